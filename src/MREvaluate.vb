@@ -1,0 +1,13 @@
+Public Class MREvaluate
+
+    Private Sub MREvaluate_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+
+    End Sub
+
+    Private Sub MREvaluate_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        Dim g As System.Drawing.Graphics = e.Graphics
+        ' Only the Star1 image is drawn at (10,10); the background is not cleared.
+        g.DrawImage(My.Resources.Star1, 10, 10)
+    End Sub
+
+End Class
