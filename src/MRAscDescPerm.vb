@@ -114,9 +114,13 @@ Public Class MRAscDescPerm
         Dim g As System.Drawing.Graphics = e.Graphics
         g.Clear(Colore)
         If CheckEnabled Then
-            g.DrawImage(My.Resources._on, 2, 2)
+            Using img As Bitmap = My.Resources._on
+                g.DrawImage(img, 2, 2)
+            End Using
         Else
-            g.DrawImage(My.Resources.off, 2, 2)
+            Using img As Bitmap = My.Resources.off
+                g.DrawImage(img, 2, 2)
+            End Using
         End If
         g.DrawString(Descr, MyFont, Brushes.Black, 20, 2)
         ' Each box is 16 pixels wide with a 2 pixel gap, so box i starts at x = 100 + 18*i, and
@@ -139,15 +143,20 @@ Public Class MRAscDescPerm
                     End If
                 Next
                 If t_check Then
-                    g.DrawImage(My.Resources.check_off, x, y)
+                    Using img As Bitmap = My.Resources.check_off
+                        g.DrawImage(img, x, y)
+                    End Using
                     g.DrawString(k, MyFont, Brushes.Black, r1, t_StringFormat)
                 Else
-                    g.DrawImage(My.Resources.check_on, x, y)
+                    Using img As Bitmap = My.Resources.check_on
+                        g.DrawImage(img, x, y)
+                    End Using
                     g.DrawString(k, MyFont, Brushes.Yellow, r1, t_StringFormat)
                 End If
                 x += 18
                 k += 1
             Next
+            t_StringFormat.Dispose()
         End If
     End Sub
     Function CheckValue(ByVal val1 As Integer) As Boolean
@@ -197,6 +206,7 @@ Public Class MRAscDescPerm
                     x += 18
                     k += 1
                 Next
+                t_StringFormat.Dispose()
             End If
             ' This repaints even when only the switch changed, since the CheckEnabled setter does
             ' not.

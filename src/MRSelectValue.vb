@@ -111,9 +111,13 @@ Public Class MRSelectValue
         Dim g As System.Drawing.Graphics = e.Graphics
         g.Clear(Colore)
         If CheckEnabled Then
-            g.DrawImage(My.Resources._on, 2, 2)
+            Using img As Bitmap = My.Resources._on
+                g.DrawImage(img, 2, 2)
+            End Using
         Else
-            g.DrawImage(My.Resources.off, 2, 2)
+            Using img As Bitmap = My.Resources.off
+                g.DrawImage(img, 2, 2)
+            End Using
         End If
         g.DrawString(Descr, MyFont, Brushes.Black, 20, 2)
         ' Box i sits at x = 100 + 18*i with width 16. For example, box 3 covers 154 to 170.
@@ -135,15 +139,20 @@ Public Class MRSelectValue
                     End If
                 Next
                 If t_check Then
-                    g.DrawImage(My.Resources.check_off, x, y)
+                    Using img As Bitmap = My.Resources.check_off
+                        g.DrawImage(img, x, y)
+                    End Using
                     g.DrawString(k, MyFont, Brushes.Black, r1, t_StringFormat)
                 Else
-                    g.DrawImage(My.Resources.check_on, x, y)
+                    Using img As Bitmap = My.Resources.check_on
+                        g.DrawImage(img, x, y)
+                    End Using
                     g.DrawString(k, MyFont, Brushes.Yellow, r1, t_StringFormat)
                 End If
                 x += 18
                 k += 1
             Next
+            t_StringFormat.Dispose()
         End If
     End Sub
     Function CheckValue(ByVal val1 As Integer) As Boolean
@@ -191,6 +200,7 @@ Public Class MRSelectValue
                     x += 18
                     k += 1
                 Next
+                t_StringFormat.Dispose()
             End If
             ' This repaint is what shows a switch toggle, since CheckEnabled does not repaint
             ' itself.

@@ -73,19 +73,27 @@ Public Class MRWinForLifeSelector
 
                 ' Numbers outside 1 to 20 can be stored in lista but never get a tile.
                 If row = 0 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_1, xw, xh)
+                    Using img As Bitmap = My.Resources.winforlife_1
+                        e.Graphics.DrawImage(img, xw, xh)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Red, xw + 21, xh + 17, sf)
                 ElseIf row = 1 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_2, xw, xh)
+                    Using img As Bitmap = My.Resources.winforlife_2
+                        e.Graphics.DrawImage(img, xw, xh)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.DarkRed, xw + 21, xh + 17, sf)
                 ElseIf row = 2 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_3, xw, xh)
+                    Using img As Bitmap = My.Resources.winforlife_3
+                        e.Graphics.DrawImage(img, xw, xh)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Blue, xw + 21, xh + 17, sf)
                 End If
 
                 Velv = Velv + 1
             Next
         Next
+        F1.Dispose()
+        sf.Dispose()
 
     End Sub
 

@@ -73,22 +73,32 @@ Public Class MRWinForLifeSelector_ori
                 ' whether it is chosen or fixed.
                 If Me.Enabled = False Then
                     ' The bitmap is scaled to 30 by 30 to match the 30-pixel step.
-                    e.Graphics.DrawImage(My.Resources.winforlife_4, xw, xh, 30, 30)
+                    Using img As Bitmap = My.Resources.winforlife_4
+                        e.Graphics.DrawImage(img, xw, xh, 30, 30)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Gray, xw + 16, xh + 13, sf)
                 ElseIf row = 0 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_1, xw, xh, 30, 30)
+                    Using img As Bitmap = My.Resources.winforlife_1
+                        e.Graphics.DrawImage(img, xw, xh, 30, 30)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Red, xw + 16, xh + 13, sf)
                 ElseIf row = 1 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_2, xw, xh, 30, 30)
+                    Using img As Bitmap = My.Resources.winforlife_2
+                        e.Graphics.DrawImage(img, xw, xh, 30, 30)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.DarkRed, xw + 16, xh + 13, sf)
                 ElseIf row = 2 Then
-                    e.Graphics.DrawImage(My.Resources.winforlife_3, xw, xh, 30, 30)
+                    Using img As Bitmap = My.Resources.winforlife_3
+                        e.Graphics.DrawImage(img, xw, xh, 30, 30)
+                    End Using
                     e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Blue, xw + 16, xh + 13, sf)
                 End If
                 xw = xw + 30
                 Velv = Velv + 1
             Next
         Next
+        F1.Dispose()
+        sf.Dispose()
 
     End Sub
 
