@@ -110,7 +110,7 @@ Public Class MRAscDescPerm
         Me.Invalidate()
     End Sub
 
-    Private Sub MRSelectValue_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub MRAscDescPerm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim g As System.Drawing.Graphics = e.Graphics
         g.Clear(Colore)
         If CheckEnabled Then
@@ -170,7 +170,7 @@ Public Class MRAscDescPerm
         Next
         Return t_Result
     End Function
-    Private Sub MRSelectValue_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub MRAscDescPerm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' This strip runs from the switch to just before the first box, so clicking the
             ' caption also flips the switch.
