@@ -172,15 +172,10 @@ Public Class MRSelectValue
             If e.X >= 2 And e.X <= 98 And e.Y >= 2 And e.Y <= 18 Then CheckEnabled = Not (CheckEnabled)
             If MaxNum > 0 Then
                 Dim i As Integer, j As Integer, k As Integer
-                Dim t_StringFormat As New System.Drawing.StringFormat()
-                t_StringFormat.Alignment = StringAlignment.Center
-                t_StringFormat.LineAlignment = StringAlignment.Center
                 Dim x As Single = 100
                 Dim y As Single = 2
                 k = StartFrom
-                j = 0
                 For i = 0 To MaxNum - 1
-                    Dim r1 As New System.Drawing.Rectangle(x, y, 16, 16)
                     ' Edges are inclusive, yet the 2 pixel gap between boxes prevents a double
                     ' hit.
                     If e.X >= x And e.X <= x + 16 And e.Y >= y And e.Y <= y + 16 Then
@@ -200,7 +195,6 @@ Public Class MRSelectValue
                     x += 18
                     k += 1
                 Next
-                t_StringFormat.Dispose()
             End If
             ' This repaint is what shows a switch toggle, since CheckEnabled does not repaint
             ' itself.
