@@ -47,9 +47,7 @@ Public Class MRAscDescPerm
     ''' </summary>
     ReadOnly Property Checked() As Boolean
         Get
-            Dim t_Value As Boolean = False
-            If Values.Count > 0 Then t_Value = True
-            Return t_Value
+            Return Values.Count > 0
         End Get
     End Property
     ''' <summary>
