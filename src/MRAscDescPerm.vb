@@ -8,7 +8,7 @@ Public Class MRAscDescPerm
     Private _MaxNum As Integer
     Private _Descr As String
     Private _Values As New System.Collections.Generic.List(Of Integer)
-    Private _COLORE As System.Drawing.Color
+    Private _Colore As System.Drawing.Color
     Private _MyFont As System.Drawing.Font
 
     Public Sub New()
@@ -87,10 +87,10 @@ Public Class MRAscDescPerm
     End Property
     Property Colore() As System.Drawing.Color
         Get
-            Return _COLORE
+            Return _Colore
         End Get
         Set(ByVal value As System.Drawing.Color)
-            _COLORE = value
+            _Colore = value
             Me.Invalidate()
         End Set
     End Property
