@@ -45,10 +45,10 @@ Public Class MRWinForLifeSelector_ori
         Dim J, K As Integer
         Dim xw, xh As Integer
         e.Graphics.Clear(Me.BackColor)
-        Dim Velv As Integer
+        Dim Numero As Integer
         Dim F1 As Drawing.Font = New Drawing.Font("Tahoma", 8, FontStyle.Bold)
         Dim sf As New StringFormat
-        Velv = 1
+        Numero = 1
         sf.Alignment = Drawing.StringAlignment.Center
         sf.LineAlignment = Drawing.StringAlignment.Center
 
@@ -58,14 +58,14 @@ Public Class MRWinForLifeSelector_ori
         For K = 1 To 4
             For J = 1 To 5
                 xh = 5
-                Dim row As Integer = 0
+                Dim stato As Integer = 0
                 ' When a number has duplicate entries the last one decides its state.
                 For I = 0 To lista.Count - 1
-                    If lista(I).v1 = Velv Then
+                    If lista(I).v1 = Numero Then
                         If lista(I).fisso = True Then
-                            row = 2
+                            stato = 2
                         Else
-                            row = 1
+                            stato = 1
                         End If
                     End If
                 Next
@@ -76,25 +76,25 @@ Public Class MRWinForLifeSelector_ori
                     Using img As Bitmap = My.Resources.winforlife_4
                         e.Graphics.DrawImage(img, xw, xh, 30, 30)
                     End Using
-                    e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Gray, xw + 16, xh + 13, sf)
-                ElseIf row = 0 Then
+                    e.Graphics.DrawString(CStr(Numero) & " ", F1, Brushes.Gray, xw + 16, xh + 13, sf)
+                ElseIf stato = 0 Then
                     Using img As Bitmap = My.Resources.winforlife_1
                         e.Graphics.DrawImage(img, xw, xh, 30, 30)
                     End Using
-                    e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Red, xw + 16, xh + 13, sf)
-                ElseIf row = 1 Then
+                    e.Graphics.DrawString(CStr(Numero) & " ", F1, Brushes.Red, xw + 16, xh + 13, sf)
+                ElseIf stato = 1 Then
                     Using img As Bitmap = My.Resources.winforlife_2
                         e.Graphics.DrawImage(img, xw, xh, 30, 30)
                     End Using
-                    e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.DarkRed, xw + 16, xh + 13, sf)
-                ElseIf row = 2 Then
+                    e.Graphics.DrawString(CStr(Numero) & " ", F1, Brushes.DarkRed, xw + 16, xh + 13, sf)
+                ElseIf stato = 2 Then
                     Using img As Bitmap = My.Resources.winforlife_3
                         e.Graphics.DrawImage(img, xw, xh, 30, 30)
                     End Using
-                    e.Graphics.DrawString(CStr(Velv) & " ", F1, Brushes.Blue, xw + 16, xh + 13, sf)
+                    e.Graphics.DrawString(CStr(Numero) & " ", F1, Brushes.Blue, xw + 16, xh + 13, sf)
                 End If
                 xw = xw + 30
-                Velv = Velv + 1
+                Numero = Numero + 1
             Next
         Next
         F1.Dispose()
@@ -105,12 +105,12 @@ Public Class MRWinForLifeSelector_ori
     Private Sub MRWinForLifeSelector_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If (e.Button = MouseButtons.Left) Then
 
-            Dim Velv As Integer
+            Dim Numero As Integer
             Dim I As Integer
             Dim J, K As Integer
             Dim xw, xh As Integer
             Dim ok As Integer
-            Velv = 1
+            Numero = 1
             xw = 5
             For K = 1 To 4
                 For J = 1 To 5
@@ -123,7 +123,7 @@ Public Class MRWinForLifeSelector_ori
                         ' ValoriFissi is True and otherwise from chosen to free, and from fixed to
                         ' free.
                         For I = 0 To lista.Count - 1
-                            If lista(I).v1 = Velv Then
+                            If lista(I).v1 = Numero Then
                                 If lista(I).fisso = False Then
                                     If ValoriFissi = True Then
                                         lista(I).fisso = True
@@ -133,13 +133,13 @@ Public Class MRWinForLifeSelector_ori
                                     Else
                                         ' Leaving the loop right after a removal is needed because
                                         ' the loop bound was taken before the list shrank.
-                                        Me.RemoveValue(Velv)
+                                        Me.RemoveValue(Numero)
                                         Invalidate()
                                         ok = 1
                                         Exit For
                                     End If
                                 Else
-                                    Me.RemoveValue(Velv)
+                                    Me.RemoveValue(Numero)
                                     Invalidate()
                                     ok = 1
                                     Exit For
@@ -147,12 +147,12 @@ Public Class MRWinForLifeSelector_ori
                             End If
                         Next
                         If ok = 0 Then
-                            Me.SetValue(Velv)
+                            Me.SetValue(Numero)
                             Invalidate()
                         End If
                     End If
                     xw = xw + 30
-                    Velv = Velv + 1
+                    Numero = Numero + 1
                 Next
             Next
         End If
